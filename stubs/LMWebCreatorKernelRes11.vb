@@ -25,6 +25,7 @@ Namespace LMWebCreatorKernelRes11
             End Get
             Set(ByVal value As String)
                 Combo.Text = value
+                m_last = Combo.Text
             End Set
         End Property
         ' Raised once for a colour picked from the list, or typed and left.
