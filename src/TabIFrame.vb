@@ -84,6 +84,7 @@ Public Class TabIFrame
             m_IFrame.m_src = txtSrc.Text
             m_kernel.ReflectPropertyChange(m_objwrp.objectname)
         End If
+        FormPageChooser.Dispose()
 
     End Sub
 
@@ -100,6 +101,7 @@ Public Class TabIFrame
             m_IFrame.m_src = txtSrc.Text
             m_kernel.ReflectPropertyChange(m_objwrp.objectname)
         End If
+        FormURL.Dispose()
     End Sub
 
     Private Sub ComboSrolling_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboSrolling.SelectedIndexChanged
