@@ -65,7 +65,7 @@ Public Class TabIFrame
         End Select
     End Sub
 
-    Private Sub UcLibBorderColor_SettingChanged() Handles UcLibColorBackground.SettingChanged
+    Private Sub UcLibColorBackground_SettingChanged() Handles UcLibColorBackground.SettingChanged
         If m_blnInitDone = False Then Return
         ' Undo is pushed before the field changes, then the change is reflected.
         m_kernel.PushUndoModifyObject(m_objwrp, False)
